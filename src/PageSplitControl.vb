@@ -12,6 +12,89 @@ Public Class PageSplitControl
     Private mSecondItemHandler As ItemActionHandler
     Private mFileType As String
 
+    Public Delegate Sub ItemActionHandler(ByVal sender As Object, ByVal e As EventArgs)
+
+    ''' <summary>
+    ''' Raised when pages dragged from the page list are dropped on lvPages.
+    ''' </summary>
+    Public Event dropOnto As ItemActionHandler
+    ''' <summary>
+    ''' Raised by btnRemove, so that the form removes this tab.
+    ''' </summary>
+    Public Event dropRemoveTab As ItemActionHandler
+
+    ''' <summary>
+    ''' The file this tab is saved to: txtFileName as a .pdf file.
+    ''' </summary>
+    Public ReadOnly Property OutputFileName() As String
+        Get
+            If txtFileName.Text.ToLower.EndsWith(".pdf") Then
+                Return txtFileName.Text
+            End If
+            Return txtFileName.Text & ".pdf"
+        End Get
+    End Property
+
+    Public Sub showLargeIcons(ByVal large As Boolean)
+        If large Then
+            lvPages.View = View.LargeIcon
+        Else
+            lvPages.View = View.SmallIcon
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Returns False when a page with the same text is already in the list.
+    ''' </summary>
+    Public Function addFileToList(ByVal item As ListViewItem) As Boolean
+        For Each lvItem As ListViewItem In lvPages.Items
+            If lvItem.Text = item.Text Then
+                Return False
+            End If
+        Next
+        lvPages.Items.Add(item)
+        Return True
+    End Function
+
+    Public Sub updateItemsSize()
+        lvPages.ArrangeIcons()
+    End Sub
+
+    Public Function getItems() As ListView.ListViewItemCollection
+        Return lvPages.Items
+    End Function
+
+    ''' <summary>
+    ''' A copy in list order, so the caller may remove the items while walking it.
+    ''' </summary>
+    Public Function getSelectedItems() As List(Of ListViewItem)
+        Return lvPages.Items.Cast(Of ListViewItem).Where(Function(lvItem) lvItem.Selected).ToList()
+    End Function
+
+    Private Sub btnBrowse_Click(sender As Object, e As EventArgs) Handles btnBrowse.Click
+        Dim output As New SaveFileDialog
+        output.Filter = "PDF Files (*.pdf)|*.pdf"
+        If output.ShowDialog() = DialogResult.OK Then
+            txtFileName.Text = output.FileName
+        End If
+    End Sub
+
+    Private Sub btnRemove_Click(sender As Object, e As EventArgs) Handles btnRemove.Click
+        RaiseEvent dropRemoveTab(Me, e)
+    End Sub
+
+    Private Sub lvPages_DragOver(sender As Object, e As DragEventArgs) Handles lvPages.DragOver
+        If e.Data.GetDataPresent("System.Windows.Forms.ListView+SelectedListViewItemCollection") Then
+            e.Effect = DragDropEffects.Move
+        End If
+    End Sub
+
+    Private Sub lvPages_DragDrop(sender As Object, e As DragEventArgs) Handles lvPages.DragDrop
+        If e.Data.GetDataPresent("System.Windows.Forms.ListView+SelectedListViewItemCollection") Then
+            RaiseEvent dropOnto(Me, e)
+        End If
+    End Sub
+
     Public Class NumericItemComparer
         Implements IComparer
         Private col As Integer

@@ -548,18 +548,16 @@ Partial Public Class PageSplitForm
                     inputDocument.ExportJpg(System.IO.Path.GetTempPath() & "\page.jpg", iTab, iTab, 120.0, 100, -1)
 
                     Dim xGr As PdfSharp.Drawing.XGraphics = PdfSharp.Drawing.XGraphics.FromPdfPage(tmpPage)
-                    ' The export is given "\page.jpg" but the file read here is "\page<n>.jpg",
-                    ' e.g. page 5 reads <temp>\page5.jpg, so this relies on the export numbering
-                    ' its output per page.
-                    Dim img As PdfSharp.Drawing.XImage = PdfSharp.Drawing.XImage.FromFile(System.IO.Path.GetTempPath() & String.Format("\page{0}.jpg", iTab))
+                    ' The export is given "\page.jpg" and numbers its output per page, e.g. page 5
+                    ' is <temp>\page-5.jpg.
+                    Dim img As PdfSharp.Drawing.XImage = PdfSharp.Drawing.XImage.FromFile(System.IO.Path.GetTempPath() & String.Format("\page-{0}.jpg", iTab))
 
                     xGr.DrawImage(img, 0, 0, tmpPage.Width, tmpPage.Height)
 
                     ' Disposed before the delete so the image no longer holds the file.
                     img.Dispose()
-                    IO.File.Delete(System.IO.Path.GetTempPath() & String.Format("\page{0}.jpg", iTab))
+                    IO.File.Delete(System.IO.Path.GetTempPath() & String.Format("\page-{0}.jpg", iTab))
 
-                    tmpDoc.Pages.Add(tmpPage)
                     tmpDoc.Close()
 
                     'Change progress for: Work on page
@@ -599,12 +597,12 @@ Partial Public Class PageSplitForm
                         inputDocument.ExportJpg(System.IO.Path.GetTempPath() & "\page.jpg", movingImagePageNumber, movingImagePageNumber, 120.0, 100, -1)
 
                         Dim xGr As PdfSharp.Drawing.XGraphics = PdfSharp.Drawing.XGraphics.FromPdfPage(tmpPage)
-                        Dim img As PdfSharp.Drawing.XImage = PdfSharp.Drawing.XImage.FromFile(System.IO.Path.GetTempPath() & String.Format("\page{0}.jpg", movingImagePageNumber))
+                        Dim img As PdfSharp.Drawing.XImage = PdfSharp.Drawing.XImage.FromFile(System.IO.Path.GetTempPath() & String.Format("\page-{0}.jpg", movingImagePageNumber))
 
                         xGr.DrawImage(img, 0, 0, tmpPage.Width, tmpPage.Height)
 
                         img.Dispose()
-                        IO.File.Delete(System.IO.Path.GetTempPath() & String.Format("\page{0}.jpg", movingImagePageNumber))
+                        IO.File.Delete(System.IO.Path.GetTempPath() & String.Format("\page-{0}.jpg", movingImagePageNumber))
 
                         Me.PageLabel.Text = String.Format("Working on: {0} of {1}", Me.OverallProgressBar.Value, Me.OverallProgressBar.Maximum)
                         Me.OverallProgressBar.Value += 1
@@ -654,7 +652,7 @@ Partial Public Class PageSplitForm
                     For Each iPage As PdfSharp.Pdf.PdfPage In doc.Pages
 
                         'Change progress for: Work on page
-                        Dim tmpFile2 As String = String.Format(Path.GetDirectoryName(Me.OutputFileName) & "\pdfsplit\" & Path.GetFileNameWithoutExtension(Me.OutputFileName) & "-{0}.pdf", Me.PageProgressBar.Value + 1)
+                        Dim tmpFile2 As String = String.Format(Path.Combine(Path.GetDirectoryName(Me.OutputFileName), Path.GetFileNameWithoutExtension(Me.OutputFileName)) & "-{0}.pdf", Me.PageProgressBar.Value + 1)
                         Me.FileLabel.Text = "Processing: " & Path.GetFileName(tmpFile2)
                         Me.OverallProgressBar.Maximum = 1
                         Me.PageLabel.Text = String.Format("Working on: {0} of {1}", Me.OverallProgressBar.Value, Me.OverallProgressBar.Maximum)

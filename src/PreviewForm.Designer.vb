@@ -21,6 +21,33 @@ Partial Public Class PreviewForm
     End Sub
 
 #Region "Windows Forms Designer generated code"
+    ''' <summary>
+    ''' Lays out the form with picPreview showing the image in fileToPreview.
+    ''' </summary>
+    Private Sub LoadPreviewForm()
+        Me.picPreview = New System.Windows.Forms.PictureBox()
+        CType(Me.picPreview, ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'picPreview
+        '
+        Me.picPreview.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.picPreview.Image = System.Drawing.Image.FromFile(Me.fileToPreview)
+        Me.picPreview.Name = "picPreview"
+        Me.picPreview.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
+        Me.picPreview.TabStop = False
+        '
+        'PreviewForm
+        '
+        Me.ClientSize = Me.picPreview.Image.Size
+        Me.Controls.Add(Me.picPreview)
+        Me.Name = "PreviewForm"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "Preview"
+        CType(Me.picPreview, ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+    End Sub
+
     Friend WithEvents picPreview As System.Windows.Forms.PictureBox
 #End Region ' Windows Forms Designer generated code
 End Class

@@ -1,0 +1,48 @@
+Namespace PDF_Splitter
+    <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+    Partial Class frmMain
+        Inherits System.Windows.Forms.Form
+
+        'Form overrides dispose to clean up the component list.
+        <System.Diagnostics.DebuggerNonUserCode()> _
+        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+            MyBase.Dispose(disposing)
+        End Sub
+
+        'Required by the Windows Form Designer
+        Private components As System.ComponentModel.IContainer
+
+        'NOTE: The following procedure is required by the Windows Form Designer
+        'It can be modified using the Windows Form Designer.  
+        'Do not modify it using the code editor.
+        <System.Diagnostics.DebuggerStepThrough()> _
+        Private Sub InitializeComponent()
+            Me.SplitControl = New PageSplitForm()
+            Me.SuspendLayout()
+            '
+            'SplitControl
+            '
+            Me.SplitControl.Dock = System.Windows.Forms.DockStyle.Fill
+            Me.SplitControl.Location = New System.Drawing.Point(0, 0)
+            Me.SplitControl.Name = "SplitControl"
+            Me.SplitControl.Size = New System.Drawing.Size(783, 480)
+            Me.SplitControl.TabIndex = 0
+            '
+            'frmMain
+            '
+            Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+            Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+            Me.ClientSize = New System.Drawing.Size(783, 480)
+            Me.Controls.Add(Me.SplitControl)
+            Me.Name = "frmMain"
+            Me.Text = "PDF Splitter"
+            Me.ResumeLayout(False)
+
+        End Sub
+        Friend WithEvents SplitControl As PageSplitForm
+
+    End Class
+End Namespace
