@@ -3,14 +3,15 @@ Namespace PDF_Splitter
 
         ''' <summary>
         ''' Closing the window during a save stops it: the save loops read CancellationStatus._Exit,
-        ''' and the window waits until the save has stopped and said so.
+        ''' and the window closes once the save has stopped and said so.
         ''' </summary>
         Private Sub frmMain_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
             If Me.SplitControl.SplitWorker.IsBusy Then
+                e.Cancel = True
+                If Not CancellationStatus._Exit Then
+                    AddHandler Me.SplitControl.SplitWorker.RunWorkerCompleted, Sub() Me.Close()
+                End If
                 CancellationStatus._Exit = True
-                While Me.SplitControl.SplitWorker.IsBusy
-                    System.Windows.Forms.Application.DoEvents()
-                End While
             End If
         End Sub
     End Class

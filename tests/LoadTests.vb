@@ -1,6 +1,20 @@
 Public Class LoadTests
 
     <Fact>
+    Sub TheProgramOpensTheWholeSplitter()
+        Run(Sub()
+                Dim shown As Boolean = False
+                WhenShown("PDF Splitter", Sub(main As PDF_Splitter.frmMain)
+                                              Dim preview As CheckBox = main.SplitControl.PreviewCheckBox
+                                              shown = main.ClientRectangle.Contains(main.RectangleToClient(preview.RectangleToScreen(preview.ClientRectangle)))
+                                              main.Close()
+                                          End Sub)
+                My.MyApplication.Main({})
+                Assert.True(shown)
+            End Sub)
+    End Sub
+
+    <Fact>
     Sub LoadListsThePagesAndRendersTheirThumbnails()
         Run(Sub()
                 Dim splitter As PageSplitForm = MainWindow()

@@ -71,6 +71,8 @@ Public Class SaveTests
                 splitter.ProcessButton.PerformClick()
                 Try
                     splitter.ParentForm.Close()
+                    WaitFor(Function() Said.Count > 0, pump:=False)
+                    Assert.True(WaitFor(Function() splitter.IsDisposed))
                 Finally
                     CancellationStatus._Exit = False
                 End Try
@@ -80,7 +82,9 @@ Public Class SaveTests
     End Sub
 
     Private Sub Save(splitter As PageSplitForm)
+        Dim before As Integer = Said.Count
         splitter.ProcessButton.PerformClick()
+        WaitFor(Function() Said.Count > before, pump:=False)
         Assert.True(WaitFor(Function() Not splitter.SplitWorker.IsBusy))
     End Sub
 

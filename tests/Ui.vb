@@ -5,7 +5,8 @@ Imports System.Threading
 
 ''' <summary>
 ''' Drives the program as a user would: its windows run on a thread of their own that pumps
-''' messages like the program's UI thread, and every window that opens over them is answered.
+''' messages like the program's UI thread, and every window that opens over them is answered
+''' from another thread, so that it is answered also while that thread waits without pumping.
 ''' </summary>
 Module Ui
 
@@ -17,6 +18,7 @@ Module Ui
     Private answered As New HashSet(Of Form)
     Private work As New Concurrent.BlockingCollection(Of Action)
     Private uiThread As Thread
+    Private watcher As New Timer(AddressOf AnswerWindows, Nothing, 50, 50)
 
     ''' <summary>
     ''' Runs steps on the one thread that all the tests' windows share, since Windows Forms under
@@ -49,9 +51,6 @@ Module Ui
 
     Private Sub DoWork()
         SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
-        Dim watcher As New Windows.Forms.Timer With {.Interval = 50}
-        AddHandler watcher.Tick, AddressOf AnswerWindows
-        watcher.Start()
         For Each steps As Action In work.GetConsumingEnumerable()
             steps()
         Next
@@ -64,21 +63,26 @@ Module Ui
         answers(title) = answer
     End Sub
 
-    Private Sub AnswerWindows(sender As Object, e As EventArgs)
-        For Each window As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If answered.Contains(window) OrElse Not window.IsHandleCreated OrElse Not window.Visible Then Continue For
-            Dim answer As Action(Of Form) = Nothing
-            If window.GetType.Name = "MessageBoxForm" Then
-                Said.Add(CStr(window.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(window)))
-                answer = Sub(box) Press(box, "OK")
-            ElseIf answers.TryGetValue(window.Text, answer) Then
-                answers.Remove(window.Text)
-            Else
-                Continue For
-            End If
-            answered.Add(window)
-            window.BeginInvoke(answer, window)
-        Next
+    Private Sub AnswerWindows(state As Object)
+        SyncLock answered
+            Try
+                For Each window As Form In Application.OpenForms.Cast(Of Form).ToList()
+                    If answered.Contains(window) OrElse Not window.IsHandleCreated OrElse Not window.Visible Then Continue For
+                    If window.GetType.Name = "MessageBoxForm" Then
+                        window.BeginInvoke(Sub() Press(window, "OK"))
+                        Said.Add(CStr(window.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(window)))
+                    ElseIf answers.ContainsKey(window.Text) Then
+                        window.BeginInvoke(answers(window.Text), window)
+                        answers.Remove(window.Text)
+                    Else
+                        Continue For
+                    End If
+                    answered.Add(window)
+                Next
+            Catch ex As InvalidOperationException
+                ' A window opened or closed while they were read: the next tick looks again.
+            End Try
+        End SyncLock
     End Sub
 
     Sub Press(window As Form, buttonText As String)
@@ -95,13 +99,15 @@ Module Ui
     End Sub
 
     ''' <summary>
-    ''' Pumps messages until condition holds; False after a minute.
+    ''' Pumps messages until condition holds; False after a minute. Without pump it only waits:
+    ''' the program writes to its labels from its workers' threads, which races with Mono's
+    ''' painting of them on this one.
     ''' </summary>
-    Function WaitFor(condition As Func(Of Boolean)) As Boolean
+    Function WaitFor(condition As Func(Of Boolean), Optional pump As Boolean = True) As Boolean
         Dim limit As Date = Date.Now.AddMinutes(1)
         While Not condition()
             If Date.Now > limit Then Return False
-            Application.DoEvents()
+            If pump Then Application.DoEvents()
             Thread.Sleep(10)
         End While
         Return True
@@ -126,7 +132,9 @@ Module Ui
     Sub LoadFile(splitter As PageSplitForm, file As String)
         splitter.FileNameBox.Text = file
         splitter.LoadButton.PerformClick()
-        Assert.True(WaitFor(Function() splitter.PagesLabel.Text.EndsWith("Pages loaded")), splitter.PagesLabel.Text)
+        Assert.True(WaitFor(Function() splitter.PagesListView.Items.Count > 0))
+        WaitFor(Function() splitter.PagesImageList.Images.Count > 0, pump:=False)
+        Assert.True(WaitFor(Function() splitter.PagesLabel.Text.EndsWith("Pages loaded")), splitter.PagesLabel.Text & " " & String.Join(" | ", Said))
     End Sub
 
     ''' <summary>
