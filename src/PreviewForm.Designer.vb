@@ -32,7 +32,8 @@ Partial Public Class PreviewForm
         'picPreview
         '
         Me.picPreview.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.picPreview.Image = System.Drawing.Image.FromFile(Me.fileToPreview)
+        ' A copy in memory: Mono's PictureBox paints nothing of an image read from a JPEG file.
+        Me.picPreview.Image = New System.Drawing.Bitmap(System.Drawing.Image.FromFile(Me.fileToPreview))
         Me.picPreview.Name = "picPreview"
         Me.picPreview.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
         Me.picPreview.TabStop = False

@@ -101,7 +101,7 @@ Public Class LoadTests
                 Assert.Equal(View.LargeIcon, CurrentTab(splitter).lvPages.View)
                 Raise(splitter.PagesListView, "OnDoubleClick", EventArgs.Empty)
                 Using page As Image = Image.FromFile(CStr(splitter.PagesListView.Items(1).Tag))
-                    Assert.Equal(Bytes(page), shown)
+                    Assert.Equal(Bytes(New Bitmap(page)), shown)
                 End Using
             End Sub)
     End Sub
