@@ -60,7 +60,9 @@ Module Ui
     ''' The next window titled title that opens is given to answer, on that window's own thread.
     ''' </summary>
     Sub WhenShown(title As String, answer As Action(Of Form))
-        answers(title) = answer
+        SyncLock answered
+            answers(title) = answer
+        End SyncLock
     End Sub
 
     Private Sub AnswerWindows(state As Object)
@@ -90,9 +92,12 @@ Module Ui
     End Sub
 
     ''' <summary>
-    ''' Types fileName into an open or save dialog's "File name:" box and presses buttonText.
+    ''' Types fileName into an open or save dialog's "File name:" box and presses buttonText, once
+    ''' the dialog has had a second to list its folder, which Mono does on a thread of its own.
     ''' </summary>
     Sub ChooseFile(dialog As Form, fileName As String, buttonText As String)
+        Dim shown As Date = Date.Now
+        WaitFor(Function() Date.Now > shown.AddSeconds(1))
         Dim label As Label = dialog.Controls.OfType(Of Label).First(Function(l) l.Text = "File name:")
         dialog.Controls.OfType(Of ComboBox).First(Function(c) Math.Abs(c.Top - label.Top) < 10).Text = fileName
         Press(dialog, buttonText)
