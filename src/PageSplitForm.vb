@@ -25,9 +25,9 @@ Partial Public Class PageSplitForm
 
     Private Sub PageSplitForm_Load(sender As Object, e As EventArgs) Handles Me.Load
 
-        ' The DoWork handlers below set label text and progress bar values from worker threads;
-        ' with this check on, those writes throw InvalidOperationException when running under the
-        ' debugger.
+        ' The DoWork handlers below read text boxes and tabs from worker threads; with this check
+        ' on, those reads throw InvalidOperationException when running under the debugger. Their
+        ' writes to labels, progress bars and message boxes go through Invoke to the UI thread.
         Control.CheckForIllegalCrossThreadCalls = False
 
     End Sub
@@ -191,7 +191,7 @@ Partial Public Class PageSplitForm
 
     Private Sub loadPages_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles LoadPagesWorker.DoWork
 
-        Me.PagesLabel.Text = Me.inputDocument.PageCount & " Pages (rendering)"
+        Me.Invoke(New MethodInvoker(Sub() Me.PagesLabel.Text = Me.inputDocument.PageCount & " Pages (rendering)"))
 
         System.IO.Directory.CreateDirectory(System.IO.Path.GetTempPath() & "\pdfsplit\" & System.IO.Path.GetFileNameWithoutExtension(Me.FileNameBox.Text))
 
@@ -205,8 +205,9 @@ Partial Public Class PageSplitForm
         'Fill the imagelist with the pages extracted on the temp folder
         For i As Integer = 1 To Me.inputDocument.PageCount
             Dim tmpFile As String = System.IO.Path.GetTempPath() & "\pdfsplit\" & System.IO.Path.GetFileNameWithoutExtension(Me.FileNameBox.Text) & String.Format("page-{0}.jpg", i)
-            ' Image.FromFile keeps each JPEG open for as long as the image lives.
-            Me.PagesImageList.Images.Add(Image.FromFile(tmpFile))
+            ' Read into memory, since Image.FromFile keeps each JPEG open for as long as the image
+            ' lives and a later export of the same file could not overwrite it.
+            Me.PagesImageList.Images.Add(Image.FromStream(New MemoryStream(File.ReadAllBytes(tmpFile))))
             System.Windows.Forms.Application.DoEvents()
         Next
 
@@ -224,7 +225,7 @@ Partial Public Class PageSplitForm
                 Me.PagesImageList = New ImageList
 
                 For i = 1 To Me.inputDocument.PageCount
-                    Me.PagesImageList.Images.Add(Image.FromFile(System.IO.Path.GetTempPath() & "\pdfsplit\" & System.IO.Path.GetFileNameWithoutExtension(Me.FileNameBox.Text) & String.Format("page-{0}.jpg", i)))
+                    Me.PagesImageList.Images.Add(Image.FromStream(New MemoryStream(File.ReadAllBytes(System.IO.Path.GetTempPath() & "\pdfsplit\" & System.IO.Path.GetFileNameWithoutExtension(Me.FileNameBox.Text) & String.Format("page-{0}.jpg", i)))))
                     System.Windows.Forms.Application.DoEvents()
                 Next
             End If
@@ -525,8 +526,10 @@ Partial Public Class PageSplitForm
 
             If Me.EachPageCheckBox.Checked Then
 
-                Me.PageProgressBar.Value = 0
-                Me.PageProgressBar.Maximum = Me.inputDocument.PageCount
+                Me.Invoke(New MethodInvoker(Sub()
+                    Me.PageProgressBar.Value = 0
+                    Me.PageProgressBar.Maximum = Me.inputDocument.PageCount
+                End Sub))
                 System.Windows.Forms.Application.DoEvents()
 
                 'Running on the document pages
@@ -534,10 +537,12 @@ Partial Public Class PageSplitForm
 
                     'Change progress for: Work on page
                     Dim tmpFile2 As String = String.Format(System.IO.Path.Combine(System.IO.Path.GetDirectoryName(Me.OutputFileName), System.IO.Path.GetFileNameWithoutExtension(Me.OutputFileName)) & "-{0}.pdf", iTab)
-                    Me.FileLabel.Text = "Processing: " & System.IO.Path.GetFileName(tmpFile2)
-                    Me.OverallProgressBar.Maximum = 1
-                    Me.PageLabel.Text = String.Format("Working on: {0} of {1}", Me.OverallProgressBar.Value, Me.OverallProgressBar.Maximum)
-                    Me.OverallProgressBar.Value = 0
+                    Me.Invoke(New MethodInvoker(Sub()
+                        Me.FileLabel.Text = "Processing: " & System.IO.Path.GetFileName(tmpFile2)
+                        Me.OverallProgressBar.Maximum = 1
+                        Me.PageLabel.Text = String.Format("Working on: {0} of {1}", Me.OverallProgressBar.Value, Me.OverallProgressBar.Maximum)
+                        Me.OverallProgressBar.Value = 0
+                    End Sub))
                     System.Windows.Forms.Application.DoEvents()
 
                     ' PDFsharp saves a document created with a file name to that file when Close
@@ -561,11 +566,13 @@ Partial Public Class PageSplitForm
                     tmpDoc.Close()
 
                     'Change progress for: Work on page
-                    Me.OverallProgressBar.Value = 1
-                    Me.PageLabel.Text = String.Format("Working on: {0} of {1}", Me.OverallProgressBar.Value, Me.OverallProgressBar.Maximum)
+                    Me.Invoke(New MethodInvoker(Sub()
+                        Me.OverallProgressBar.Value = 1
+                        Me.PageLabel.Text = String.Format("Working on: {0} of {1}", Me.OverallProgressBar.Value, Me.OverallProgressBar.Maximum)
+                    End Sub))
                     System.Windows.Forms.Application.DoEvents()
 
-                    Me.PageProgressBar.Value += 1
+                    Me.Invoke(New MethodInvoker(Sub() Me.PageProgressBar.Value += 1))
                     System.Windows.Forms.Application.DoEvents()
                     ' Stops only when CancellationStatus._Exit is set and at least two pages have
                     ' been written.
@@ -577,17 +584,21 @@ Partial Public Class PageSplitForm
             Else
                 'Save different files
 
-                Me.PageProgressBar.Value = 0
-                Me.PageProgressBar.Maximum = Me.OutputTabs.TabCount
+                Me.Invoke(New MethodInvoker(Sub()
+                    Me.PageProgressBar.Value = 0
+                    Me.PageProgressBar.Maximum = Me.OutputTabs.TabCount
+                End Sub))
 
                 For Each obj2 As TabPage In Me.OutputTabs.TabPages
 
                     Dim objTab As PageSplitControl = obj2.Controls(0)
 
-                    Me.OverallProgressBar.Maximum = objTab.getItems.Count
-                    Me.OverallProgressBar.Value = 0
+                    Me.Invoke(New MethodInvoker(Sub()
+                        Me.OverallProgressBar.Maximum = objTab.getItems.Count
+                        Me.OverallProgressBar.Value = 0
+                    End Sub))
                     Dim newDoc As New PdfSharp.Pdf.PdfDocument(objTab.OutputFileName)
-                    Me.FileLabel.Text = "Processing: " & System.IO.Path.GetFileName(objTab.OutputFileName)
+                    Me.Invoke(New MethodInvoker(Sub() Me.FileLabel.Text = "Processing: " & System.IO.Path.GetFileName(objTab.OutputFileName)))
                     System.Windows.Forms.Application.DoEvents()
 
                     For Each lvItem As ListViewItem In objTab.getItems
@@ -604,8 +615,10 @@ Partial Public Class PageSplitForm
                         img.Dispose()
                         IO.File.Delete(System.IO.Path.GetTempPath() & String.Format("\page-{0}.jpg", movingImagePageNumber))
 
-                        Me.PageLabel.Text = String.Format("Working on: {0} of {1}", Me.OverallProgressBar.Value, Me.OverallProgressBar.Maximum)
-                        Me.OverallProgressBar.Value += 1
+                        Me.Invoke(New MethodInvoker(Sub()
+                            Me.PageLabel.Text = String.Format("Working on: {0} of {1}", Me.OverallProgressBar.Value, Me.OverallProgressBar.Maximum)
+                            Me.OverallProgressBar.Value += 1
+                        End Sub))
                         System.Windows.Forms.Application.DoEvents()
                         If CancellationStatus._Exit And Me.OverallProgressBar.Value >= 2 Then
                             Exit For
@@ -613,7 +626,7 @@ Partial Public Class PageSplitForm
                     Next
                     newDoc.Close()
 
-                    Me.PageProgressBar.Value += 1
+                    Me.Invoke(New MethodInvoker(Sub() Me.PageProgressBar.Value += 1))
                     System.Windows.Forms.Application.DoEvents()
 
                 Next
@@ -626,10 +639,11 @@ Partial Public Class PageSplitForm
 
     Private Sub bwSplitFiles_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles SplitWorker.DoWork
 
+        'Can the file be opened for copying its pages?
+        Dim doc As PdfSharp.Pdf.PdfDocument = Nothing
+
         Try
 
-            'Can the file be opened for copying its pages?
-            Dim doc As PdfSharp.Pdf.PdfDocument = Nothing
             ' Tells which path wrote the output, since processPages runs inside the catch.
             Dim pagesRendered As Boolean = False
             Try
@@ -644,8 +658,10 @@ Partial Public Class PageSplitForm
 
                 If Me.EachPageCheckBox.Checked Then
 
-                    Me.PageProgressBar.Value = 0
-                    Me.PageProgressBar.Maximum = doc.PageCount
+                    Me.Invoke(New MethodInvoker(Sub()
+                        Me.PageProgressBar.Value = 0
+                        Me.PageProgressBar.Maximum = doc.PageCount
+                    End Sub))
                     System.Windows.Forms.Application.DoEvents()
 
                     'Running on the document pages
@@ -653,10 +669,12 @@ Partial Public Class PageSplitForm
 
                         'Change progress for: Work on page
                         Dim tmpFile2 As String = String.Format(Path.Combine(Path.GetDirectoryName(Me.OutputFileName), Path.GetFileNameWithoutExtension(Me.OutputFileName)) & "-{0}.pdf", Me.PageProgressBar.Value + 1)
-                        Me.FileLabel.Text = "Processing: " & Path.GetFileName(tmpFile2)
-                        Me.OverallProgressBar.Maximum = 1
-                        Me.PageLabel.Text = String.Format("Working on: {0} of {1}", Me.OverallProgressBar.Value, Me.OverallProgressBar.Maximum)
-                        Me.OverallProgressBar.Value = 0
+                        Me.Invoke(New MethodInvoker(Sub()
+                            Me.FileLabel.Text = "Processing: " & Path.GetFileName(tmpFile2)
+                            Me.OverallProgressBar.Maximum = 1
+                            Me.PageLabel.Text = String.Format("Working on: {0} of {1}", Me.OverallProgressBar.Value, Me.OverallProgressBar.Maximum)
+                            Me.OverallProgressBar.Value = 0
+                        End Sub))
                         System.Windows.Forms.Application.DoEvents()
 
                         Dim tmpDoc As New PdfSharp.Pdf.PdfDocument(tmpFile2)
@@ -664,11 +682,13 @@ Partial Public Class PageSplitForm
                         tmpDoc.Close()
 
                         'Change progress for: Work on page
-                        Me.OverallProgressBar.Value = 1
-                        Me.PageLabel.Text = String.Format("Working on: {0} of {1}", Me.OverallProgressBar.Value, Me.OverallProgressBar.Maximum)
+                        Me.Invoke(New MethodInvoker(Sub()
+                            Me.OverallProgressBar.Value = 1
+                            Me.PageLabel.Text = String.Format("Working on: {0} of {1}", Me.OverallProgressBar.Value, Me.OverallProgressBar.Maximum)
+                        End Sub))
                         System.Windows.Forms.Application.DoEvents()
 
-                        Me.PageProgressBar.Value += 1
+                        Me.Invoke(New MethodInvoker(Sub() Me.PageProgressBar.Value += 1))
                         System.Windows.Forms.Application.DoEvents()
                         If CancellationStatus._Exit And Me.PageProgressBar.Value >= 2 Then
                             Exit For
@@ -678,17 +698,21 @@ Partial Public Class PageSplitForm
                 Else
                     'Save different files
 
-                    Me.PageProgressBar.Value = 0
-                    Me.PageProgressBar.Maximum = Me.OutputTabs.TabCount
+                    Me.Invoke(New MethodInvoker(Sub()
+                        Me.PageProgressBar.Value = 0
+                        Me.PageProgressBar.Maximum = Me.OutputTabs.TabCount
+                    End Sub))
                     System.Windows.Forms.Application.DoEvents()
 
                     For Each tabPage2 As TabPage In Me.OutputTabs.TabPages
 
                         Dim tabPageFile As PageSplitControl = tabPage2.Controls(0)
 
-                        Me.FileLabel.Text = "Processing: " & System.IO.Path.GetFileName(tabPageFile.OutputFileName)
-                        Me.OverallProgressBar.Maximum = tabPageFile.getItems.Count
-                        Me.OverallProgressBar.Value = 0
+                        Me.Invoke(New MethodInvoker(Sub()
+                            Me.FileLabel.Text = "Processing: " & System.IO.Path.GetFileName(tabPageFile.OutputFileName)
+                            Me.OverallProgressBar.Maximum = tabPageFile.getItems.Count
+                            Me.OverallProgressBar.Value = 0
+                        End Sub))
                         System.Windows.Forms.Application.DoEvents()
 
                         Dim tmpDoc As New PdfSharp.Pdf.PdfDocument(tabPageFile.OutputFileName)
@@ -701,8 +725,10 @@ Partial Public Class PageSplitForm
                             ' in the order they appear in the tab's list.
                             tmpDoc.Pages.Add(doc.Pages(movingImagePageNumber - 1))
 
-                            Me.PageLabel.Text = String.Format("Working on: {0} of {1}", Me.OverallProgressBar.Value, Me.OverallProgressBar.Maximum)
-                            Me.OverallProgressBar.Value += 1
+                            Me.Invoke(New MethodInvoker(Sub()
+                                Me.PageLabel.Text = String.Format("Working on: {0} of {1}", Me.OverallProgressBar.Value, Me.OverallProgressBar.Maximum)
+                                Me.OverallProgressBar.Value += 1
+                            End Sub))
                             System.Windows.Forms.Application.DoEvents()
                             ' Exit For only leaves this tab's page loop: the file is still closed
                             ' with the pages written so far and the remaining tabs are still
@@ -713,22 +739,23 @@ Partial Public Class PageSplitForm
                         Next
                         tmpDoc.Close()
 
-                        Me.PageProgressBar.Value += 1
+                        Me.Invoke(New MethodInvoker(Sub() Me.PageProgressBar.Value += 1))
                         System.Windows.Forms.Application.DoEvents()
                     Next
-                    doc.Dispose()
                 End If
+                doc.Dispose()
 
             End If
 
             If CancellationStatus._Exit Then
-                MsgBox("Process canceled", MsgBoxStyle.Information)
+                Me.Invoke(New MethodInvoker(Sub() MsgBox("Process canceled", MsgBoxStyle.Information)))
             Else
-                MsgBox("Done!", MsgBoxStyle.Information)
+                Me.Invoke(New MethodInvoker(Sub() MsgBox("Done!", MsgBoxStyle.Information)))
             End If
 
         Catch ex As Exception
-            MsgBox("Error: " & ex.Message, MsgBoxStyle.Information)
+            If doc IsNot Nothing Then doc.Dispose()
+            Me.Invoke(New MethodInvoker(Sub() MsgBox("Error: " & ex.Message, MsgBoxStyle.Information)))
         End Try
 
     End Sub
@@ -817,8 +844,11 @@ Partial Public Class PageSplitForm
     ''' Cpages of Tpages are done; 7 of 20 shows 35%.
     ''' </summary>
     Private Function pagesPrint(ByVal Tpages As Integer, ByVal Cpages As Integer) As Boolean Handles inputDocument.ExportJpgProgress
-        PagesLabel.Text = _
+        ' Raised on the worker threads that export pages.
+        Me.Invoke(New MethodInvoker(Sub()
+            PagesLabel.Text = _
       String.Format("Tpages {0} ->" & vbLf & " Cpages are {1}% completed", Tpages, Math.Round(Cpages / Tpages * 100, 0))
+        End Sub))
     End Function
 
     Private Sub lnkRefresh_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lnkRefresh.Click
@@ -837,7 +867,7 @@ Partial Public Class PageSplitForm
                 Me.PagesImageList = New ImageList
 
                 For i As Integer = 1 To Me.inputDocument.PageCount
-                    Me.PagesImageList.Images.Add(Image.FromFile(System.IO.Path.GetTempPath() & "\pdfsplit\" & System.IO.Path.GetFileNameWithoutExtension(Me.FileNameBox.Text) & String.Format("page-{0}.jpg", i)))
+                    Me.PagesImageList.Images.Add(Image.FromStream(New MemoryStream(File.ReadAllBytes(System.IO.Path.GetTempPath() & "\pdfsplit\" & System.IO.Path.GetFileNameWithoutExtension(Me.FileNameBox.Text) & String.Format("page-{0}.jpg", i)))))
                     System.Windows.Forms.Application.DoEvents()
                 Next
             End If

@@ -20,11 +20,13 @@ Public Class LoadTests
                 Dim splitter As PageSplitForm = MainWindow()
                 Dim labels As New List(Of String)
                 AddHandler splitter.PagesLabel.TextChanged, Sub() labels.Add(splitter.PagesLabel.Text)
+                Dim offThread As List(Of String) = WrittenByWorkers(splitter.PagesLabel)
                 LoadFile(splitter, MakePdf(5))
                 Assert.Equal("Pg1,Pg2,Pg3,Pg4,Pg5", Texts(splitter.PagesListView.Items))
                 Assert.Equal(5, splitter.PagesListView.LargeImageList.Images.Count)
                 Assert.Equal(4, splitter.PagesListView.Items(4).ImageIndex)
                 Assert.Contains(labels, Function(text) text.EndsWith("100% completed"))
+                Assert.Empty(offThread)
                 Assert.Empty(Said)
             End Sub)
     End Sub

@@ -14,8 +14,10 @@ Public Class SaveTests
                 SelectPages(splitter.PagesListView, "Pg5")
                 splitter.AddButton.PerformClick()
                 CurrentTab(splitter).txtFileName.Text = Path.Combine(folder, "second.pdf")
+                Dim offThread As List(Of String) = WrittenByWorkers(splitter.FileLabel, splitter.PageLabel)
                 Save(splitter)
                 Assert.Equal({"Done!"}, Said)
+                Assert.Empty(offThread)
                 Dim first As String = Tool("pdftotext", Path.Combine(folder, "first.pdf"), "-")
                 Assert.Equal(2, PageCount(Path.Combine(folder, "first.pdf")))
                 Assert.InRange(first.IndexOf("Page 1"), first.IndexOf("Page 3") + 1, first.Length)
@@ -48,6 +50,7 @@ Public Class SaveTests
                 Dim folder As String = NewFolder()
                 splitter.AddAllButton.PerformClick()
                 CurrentTab(splitter).txtFileName.Text = Path.Combine(folder, "all.pdf")
+                Dim offThread As List(Of String) = WrittenByWorkers(splitter.FileLabel, splitter.PageLabel, splitter.PagesLabel)
                 Save(splitter)
                 Assert.Equal(2, PageCount(Path.Combine(folder, "all.pdf")))
                 Assert.Equal(2, Images(Path.Combine(folder, "all.pdf")))
@@ -55,6 +58,7 @@ Public Class SaveTests
                 WhenShown("Save As", Sub(dialog) ChooseFile(dialog, Path.Combine(folder, "page.pdf"), "Save"))
                 Save(splitter)
                 Assert.Equal({"Done!", "Done!"}, Said)
+                Assert.Empty(offThread)
                 For i As Integer = 1 To 2
                     Assert.Equal(1, Images(Path.Combine(folder, "page-" & i & ".pdf")))
                 Next
@@ -71,7 +75,6 @@ Public Class SaveTests
                 splitter.ProcessButton.PerformClick()
                 Try
                     splitter.ParentForm.Close()
-                    WaitFor(Function() Said.Count > 0, pump:=False)
                     Assert.True(WaitFor(Function() splitter.IsDisposed))
                 Finally
                     CancellationStatus._Exit = False
@@ -82,9 +85,7 @@ Public Class SaveTests
     End Sub
 
     Private Sub Save(splitter As PageSplitForm)
-        Dim before As Integer = Said.Count
         splitter.ProcessButton.PerformClick()
-        WaitFor(Function() Said.Count > before, pump:=False)
         Assert.True(WaitFor(Function() Not splitter.SplitWorker.IsBusy))
     End Sub
 

@@ -6,7 +6,7 @@ Imports System.Threading
 ''' <summary>
 ''' Drives the program as a user would: its windows run on a thread of their own that pumps
 ''' messages like the program's UI thread, and every window that opens over them is answered
-''' from another thread, so that it is answered also while that thread waits without pumping.
+''' from another thread.
 ''' </summary>
 Module Ui
 
@@ -104,15 +104,13 @@ Module Ui
     End Sub
 
     ''' <summary>
-    ''' Pumps messages until condition holds; False after a minute. Without pump it only waits:
-    ''' the program writes to its labels from its workers' threads, which races with Mono's
-    ''' painting of them on this one.
+    ''' Pumps messages until condition holds; False after a minute.
     ''' </summary>
-    Function WaitFor(condition As Func(Of Boolean), Optional pump As Boolean = True) As Boolean
+    Function WaitFor(condition As Func(Of Boolean)) As Boolean
         Dim limit As Date = Date.Now.AddMinutes(1)
         While Not condition()
             If Date.Now > limit Then Return False
-            If pump Then Application.DoEvents()
+            Application.DoEvents()
             Thread.Sleep(10)
         End While
         Return True
@@ -138,7 +136,6 @@ Module Ui
         splitter.FileNameBox.Text = file
         splitter.LoadButton.PerformClick()
         Assert.True(WaitFor(Function() splitter.PagesListView.Items.Count > 0))
-        WaitFor(Function() splitter.PagesImageList.Images.Count > 0, pump:=False)
         Assert.True(WaitFor(Function() splitter.PagesLabel.Text.EndsWith("Pages loaded")), splitter.PagesLabel.Text & " " & String.Join(" | ", Said))
     End Sub
 
@@ -150,6 +147,17 @@ Module Ui
         If password IsNot Nothing Then WhenShown("Password", Sub(dialog) TypePassword(dialog, password, "OK"))
         LoadFile(splitter, file)
         Return splitter
+    End Function
+
+    ''' <summary>
+    ''' The texts that the labels are given from threads other than their window's.
+    ''' </summary>
+    Function WrittenByWorkers(ParamArray labels As Label()) As List(Of String)
+        Dim written As New List(Of String)
+        For Each label As Label In labels
+            AddHandler label.TextChanged, Sub() If label.InvokeRequired Then written.Add(label.Text)
+        Next
+        Return written
     End Function
 
     Sub TypePassword(dialog As PDF_Splitter.frmPassword, password As String, buttonText As String)
