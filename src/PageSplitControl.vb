@@ -108,13 +108,11 @@ Public Class PageSplitControl
             col = column
         End Sub
         Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements IComparer.Compare
-            Dim result As Integer = -1
             ' Parses the number after "Page " so pages sort numerically, e.g. "Page 9" before
             ' "Page 10". Text not in that form throws a FormatException.
             Dim xPage As Integer = Integer.Parse(CType(x, ListViewItem).SubItems(col).Text.Replace("Page ", String.Empty))
             Dim yPage As Integer = Integer.Parse(CType(y, ListViewItem).SubItems(col).Text.Replace("Page ", String.Empty))
-            result = xPage.CompareTo(yPage)
-            Return result
+            Return xPage.CompareTo(yPage)
         End Function
     End Class
 End Class

@@ -72,7 +72,7 @@ Partial Public Class PageSplitForm
 
                     Dim passwordForm As New PDF_Splitter.frmPassword()
                     If passwordForm.ShowDialog = DialogResult.OK Then
-                        Me.password = CStr(passwordForm.Password)
+                        Me.password = passwordForm.Password
                         Me.inputDocument.OwnerPassword = Me.password
                     Else
                         Me.LoadButton.Enabled = True
@@ -456,9 +456,7 @@ Partial Public Class PageSplitForm
 
     Private Sub btnRemove_Click(sender As Object, e As EventArgs) Handles RemoveButton.Click
 
-        Dim addCount As Integer = 0
         Dim currentSP As PageSplitControl = Me.OutputTabs.SelectedTab.Controls(0)
-        Dim asyncCount As Integer = 1
 
         For Each lvItem As ListViewItem In currentSP.getSelectedItems
             lvItem.Remove()
@@ -468,7 +466,6 @@ Partial Public Class PageSplitForm
 
     Private Sub btnClear_Click(sender As Object, e As EventArgs) Handles ClearButton.Click
 
-        Dim addCount As Integer = 0
         Dim currentSP As PageSplitControl = Me.OutputTabs.SelectedTab.Controls(0)
 
         currentSP.lvPages.Items.Clear()
@@ -793,10 +790,7 @@ Partial Public Class PageSplitForm
                 Dim tabC As TabControl = sender
                 ' Drag coordinates are in screen space; tab rectangles are in client space.
                 Dim tabP As Point = tabC.PointToClient(New Point(e.X, e.Y))
-                'selectedindex is the index of the currently selected tab
-                Dim tIndex As Integer = tabC.SelectedIndex
-
-                tIndex = getSelectedTabIndex(tabP, tabC)
+                Dim tIndex As Integer = getSelectedTabIndex(tabP, tabC)
 
                 'Select the tab under the pointer while dragging
                 If tIndex <> tabC.SelectedIndex Then
