@@ -416,16 +416,16 @@ Partial Public Class PageSplitForm
 
         Dim addCount As Integer = 0
         Dim currentSP As PageSplitControl = Me.OutputTabs.SelectedTab.Controls(0)
-        Dim asyncCount As Integer = 1
+        Dim position As Integer = 1
 
         For Each lvItem As ListViewItem In Me.PagesListView.Items
-            ' asyncCount is the 1-based position in the page list, which runMethod fills in page
+            ' position is 1-based in the page list, which runMethod fills in page
             ' order, so odd positions are pages 1, 3, 5 and so on. AndAlso keeps the other pages
             ' from reaching addFileToList.
-            If (asyncCount Mod 2 = 1 AndAlso currentSP.addFileToList(lvItem.Clone)) Then
+            If (position Mod 2 = 1 AndAlso currentSP.addFileToList(lvItem.Clone)) Then
                 addCount += 1
             End If
-            asyncCount += 1
+            position += 1
         Next
 
         If (addCount > 0) Then
@@ -438,14 +438,14 @@ Partial Public Class PageSplitForm
 
         Dim addCount As Integer = 0
         Dim currentSP As PageSplitControl = Me.OutputTabs.SelectedTab.Controls(0)
-        Dim asyncCount As Integer = 1
+        Dim position As Integer = 1
 
         For Each lvItem As ListViewItem In Me.PagesListView.Items
             ' Same as btnAddOdd_Click with even positions: pages 2, 4, 6.
-            If (asyncCount Mod 2 = 0 AndAlso currentSP.addFileToList(lvItem.Clone)) Then
+            If (position Mod 2 = 0 AndAlso currentSP.addFileToList(lvItem.Clone)) Then
                 addCount += 1
             End If
-            asyncCount += 1
+            position += 1
         Next
 
         If (addCount > 0) Then
@@ -530,12 +530,12 @@ Partial Public Class PageSplitForm
                 System.Windows.Forms.Application.DoEvents()
 
                 'Running on the document pages
-                For iTab As Integer = 1 To Me.inputDocument.PageCount
+                For pageNumber As Integer = 1 To Me.inputDocument.PageCount
 
                     'Change progress for: Work on page
-                    Dim tmpFile2 As String = String.Format(System.IO.Path.Combine(System.IO.Path.GetDirectoryName(Me.OutputFileName), System.IO.Path.GetFileNameWithoutExtension(Me.OutputFileName)) & "-{0}.pdf", iTab)
+                    Dim pageFileName As String = String.Format(System.IO.Path.Combine(System.IO.Path.GetDirectoryName(Me.OutputFileName), System.IO.Path.GetFileNameWithoutExtension(Me.OutputFileName)) & "-{0}.pdf", pageNumber)
                     Me.Invoke(New MethodInvoker(Sub()
-                        Me.FileLabel.Text = "Processing: " & System.IO.Path.GetFileName(tmpFile2)
+                        Me.FileLabel.Text = "Processing: " & System.IO.Path.GetFileName(pageFileName)
                         Me.OverallProgressBar.Maximum = 1
                         Me.PageLabel.Text = String.Format("Working on: {0} of {1}", Me.OverallProgressBar.Value, Me.OverallProgressBar.Maximum)
                         Me.OverallProgressBar.Value = 0
@@ -544,21 +544,21 @@ Partial Public Class PageSplitForm
 
                     ' PDFsharp saves a document created with a file name to that file when Close
                     ' is called.
-                    Dim tmpDoc As New PdfSharp.Pdf.PdfDocument(tmpFile2)
+                    Dim tmpDoc As New PdfSharp.Pdf.PdfDocument(pageFileName)
 
                     Dim tmpPage As PdfSharp.Pdf.PdfPage = tmpDoc.Pages.Add()
-                    inputDocument.ExportJpg(System.IO.Path.GetTempPath() & "\page.jpg", iTab, iTab, 120.0, 100, -1)
+                    inputDocument.ExportJpg(System.IO.Path.GetTempPath() & "\page.jpg", pageNumber, pageNumber, 120.0, 100, -1)
 
                     Dim xGr As PdfSharp.Drawing.XGraphics = PdfSharp.Drawing.XGraphics.FromPdfPage(tmpPage)
                     ' The export is given "\page.jpg" and numbers its output per page, e.g. page 5
                     ' is <temp>\page-5.jpg.
-                    Dim img As PdfSharp.Drawing.XImage = PdfSharp.Drawing.XImage.FromFile(System.IO.Path.GetTempPath() & String.Format("\page-{0}.jpg", iTab))
+                    Dim img As PdfSharp.Drawing.XImage = PdfSharp.Drawing.XImage.FromFile(System.IO.Path.GetTempPath() & String.Format("\page-{0}.jpg", pageNumber))
 
                     xGr.DrawImage(img, 0, 0, tmpPage.Width, tmpPage.Height)
 
                     ' Disposed before the delete so the image no longer holds the file.
                     img.Dispose()
-                    IO.File.Delete(System.IO.Path.GetTempPath() & String.Format("\page-{0}.jpg", iTab))
+                    IO.File.Delete(System.IO.Path.GetTempPath() & String.Format("\page-{0}.jpg", pageNumber))
 
                     tmpDoc.Close()
 
@@ -586,31 +586,31 @@ Partial Public Class PageSplitForm
                     Me.PageProgressBar.Maximum = Me.OutputTabs.TabCount
                 End Sub))
 
-                For Each obj2 As TabPage In Me.OutputTabs.TabPages
+                For Each tmpTab As TabPage In Me.OutputTabs.TabPages
 
-                    Dim objTab As PageSplitControl = obj2.Controls(0)
+                    Dim tmpSplitControl As PageSplitControl = tmpTab.Controls(0)
 
                     Me.Invoke(New MethodInvoker(Sub()
-                        Me.OverallProgressBar.Maximum = objTab.getItems.Count
+                        Me.OverallProgressBar.Maximum = tmpSplitControl.getItems.Count
                         Me.OverallProgressBar.Value = 0
                     End Sub))
-                    Dim newDoc As New PdfSharp.Pdf.PdfDocument(objTab.OutputFileName)
-                    Me.Invoke(New MethodInvoker(Sub() Me.FileLabel.Text = "Processing: " & System.IO.Path.GetFileName(objTab.OutputFileName)))
+                    Dim newDoc As New PdfSharp.Pdf.PdfDocument(tmpSplitControl.OutputFileName)
+                    Me.Invoke(New MethodInvoker(Sub() Me.FileLabel.Text = "Processing: " & System.IO.Path.GetFileName(tmpSplitControl.OutputFileName)))
                     System.Windows.Forms.Application.DoEvents()
 
-                    For Each lvItem As ListViewItem In objTab.getItems
-                        Dim movingImagePageNumber As Integer = CInt(lvItem.Text.Replace("Pg", String.Empty))
+                    For Each lvItem As ListViewItem In tmpSplitControl.getItems
+                        Dim pageNumber As Integer = CInt(lvItem.Text.Replace("Pg", String.Empty))
 
                         Dim tmpPage As PdfSharp.Pdf.PdfPage = newDoc.Pages.Add()
-                        inputDocument.ExportJpg(System.IO.Path.GetTempPath() & "\page.jpg", movingImagePageNumber, movingImagePageNumber, 120.0, 100, -1)
+                        inputDocument.ExportJpg(System.IO.Path.GetTempPath() & "\page.jpg", pageNumber, pageNumber, 120.0, 100, -1)
 
                         Dim xGr As PdfSharp.Drawing.XGraphics = PdfSharp.Drawing.XGraphics.FromPdfPage(tmpPage)
-                        Dim img As PdfSharp.Drawing.XImage = PdfSharp.Drawing.XImage.FromFile(System.IO.Path.GetTempPath() & String.Format("\page-{0}.jpg", movingImagePageNumber))
+                        Dim img As PdfSharp.Drawing.XImage = PdfSharp.Drawing.XImage.FromFile(System.IO.Path.GetTempPath() & String.Format("\page-{0}.jpg", pageNumber))
 
                         xGr.DrawImage(img, 0, 0, tmpPage.Width, tmpPage.Height)
 
                         img.Dispose()
-                        IO.File.Delete(System.IO.Path.GetTempPath() & String.Format("\page-{0}.jpg", movingImagePageNumber))
+                        IO.File.Delete(System.IO.Path.GetTempPath() & String.Format("\page-{0}.jpg", pageNumber))
 
                         Me.Invoke(New MethodInvoker(Sub()
                             Me.PageLabel.Text = String.Format("Working on: {0} of {1}", Me.OverallProgressBar.Value, Me.OverallProgressBar.Maximum)
@@ -665,16 +665,16 @@ Partial Public Class PageSplitForm
                     For Each iPage As PdfSharp.Pdf.PdfPage In doc.Pages
 
                         'Change progress for: Work on page
-                        Dim tmpFile2 As String = String.Format(Path.Combine(Path.GetDirectoryName(Me.OutputFileName), Path.GetFileNameWithoutExtension(Me.OutputFileName)) & "-{0}.pdf", Me.PageProgressBar.Value + 1)
+                        Dim pageFileName As String = String.Format(Path.Combine(Path.GetDirectoryName(Me.OutputFileName), Path.GetFileNameWithoutExtension(Me.OutputFileName)) & "-{0}.pdf", Me.PageProgressBar.Value + 1)
                         Me.Invoke(New MethodInvoker(Sub()
-                            Me.FileLabel.Text = "Processing: " & Path.GetFileName(tmpFile2)
+                            Me.FileLabel.Text = "Processing: " & Path.GetFileName(pageFileName)
                             Me.OverallProgressBar.Maximum = 1
                             Me.PageLabel.Text = String.Format("Working on: {0} of {1}", Me.OverallProgressBar.Value, Me.OverallProgressBar.Maximum)
                             Me.OverallProgressBar.Value = 0
                         End Sub))
                         System.Windows.Forms.Application.DoEvents()
 
-                        Dim tmpDoc As New PdfSharp.Pdf.PdfDocument(tmpFile2)
+                        Dim tmpDoc As New PdfSharp.Pdf.PdfDocument(pageFileName)
                         tmpDoc.Pages.Add(iPage)
                         tmpDoc.Close()
 
@@ -701,26 +701,26 @@ Partial Public Class PageSplitForm
                     End Sub))
                     System.Windows.Forms.Application.DoEvents()
 
-                    For Each tabPage2 As TabPage In Me.OutputTabs.TabPages
+                    For Each tmpTab As TabPage In Me.OutputTabs.TabPages
 
-                        Dim tabPageFile As PageSplitControl = tabPage2.Controls(0)
+                        Dim tmpSplitControl As PageSplitControl = tmpTab.Controls(0)
 
                         Me.Invoke(New MethodInvoker(Sub()
-                            Me.FileLabel.Text = "Processing: " & System.IO.Path.GetFileName(tabPageFile.OutputFileName)
-                            Me.OverallProgressBar.Maximum = tabPageFile.getItems.Count
+                            Me.FileLabel.Text = "Processing: " & System.IO.Path.GetFileName(tmpSplitControl.OutputFileName)
+                            Me.OverallProgressBar.Maximum = tmpSplitControl.getItems.Count
                             Me.OverallProgressBar.Value = 0
                         End Sub))
                         System.Windows.Forms.Application.DoEvents()
 
-                        Dim tmpDoc As New PdfSharp.Pdf.PdfDocument(tabPageFile.OutputFileName)
+                        Dim tmpDoc As New PdfSharp.Pdf.PdfDocument(tmpSplitControl.OutputFileName)
 
-                        For Each lvItem As ListViewItem In tabPageFile.getItems
+                        For Each lvItem As ListViewItem In tmpSplitControl.getItems
 
-                            Dim movingImagePageNumber As Integer = CInt(lvItem.Text.Replace("Pg", String.Empty))
+                            Dim pageNumber As Integer = CInt(lvItem.Text.Replace("Pg", String.Empty))
 
                             ' Page numbers are 1-based and doc.Pages is 0-based; pages are written
                             ' in the order they appear in the tab's list.
-                            tmpDoc.Pages.Add(doc.Pages(movingImagePageNumber - 1))
+                            tmpDoc.Pages.Add(doc.Pages(pageNumber - 1))
 
                             Me.Invoke(New MethodInvoker(Sub()
                                 Me.PageLabel.Text = String.Format("Working on: {0} of {1}", Me.OverallProgressBar.Value, Me.OverallProgressBar.Maximum)
@@ -796,10 +796,10 @@ Partial Public Class PageSplitForm
                 If tIndex <> tabC.SelectedIndex Then
                     tabC.SelectedIndex = tIndex
                     tabC.Focus()
-                    Dim q As Rectangle = tabC.GetTabRect(tIndex)
+                    Dim tabRect As Rectangle = tabC.GetTabRect(tIndex)
                     ' Moves the pointer to the centre of the newly selected header, e.g. a
                     ' rectangle at (2, 2) sized 50 by 18 gives (27, 11).
-                    System.Windows.Forms.Cursor.Position = tabC.PointToScreen(New Point(q.X + q.Width / 2, q.Y + q.Height / 2))
+                    System.Windows.Forms.Cursor.Position = tabC.PointToScreen(New Point(tabRect.X + tabRect.Width / 2, tabRect.Y + tabRect.Height / 2))
 
                 End If
             End If
@@ -813,10 +813,10 @@ Partial Public Class PageSplitForm
     ''' </summary>
     Private Function getSelectedTabIndex(ByVal p As Point, ByVal tabM As TabControl) As Integer
         Dim i As Integer = 0
-        Dim tr As Rectangle
+        Dim tabRect As Rectangle
         For i = 0 To tabM.TabCount - 1
-            tr = tabM.GetTabRect(i)
-            If tr.Contains(p.X, p.Y) Then
+            tabRect = tabM.GetTabRect(i)
+            If tabRect.Contains(p.X, p.Y) Then
                 Return i
             End If
         Next
