@@ -5,12 +5,12 @@ Public Class PageSplitControl
         ' Add any initialization after the InitializeComponent() call.
         txtFileName.Text = System.IO.Path.GetDirectoryName(sFileName) & "\" & System.IO.Path.GetFileNameWithoutExtension(sFileName) & " " & sFileNumber & ""
         ' Keeps the file number passed to the constructor.
-        mFileType = sFileNumber
+        mFileNumber = sFileNumber
     End Sub
 
     Private mFirstItemHandler As ItemActionHandler
     Private mSecondItemHandler As ItemActionHandler
-    Private mFileType As String
+    Private mFileNumber As String
 
     Public Delegate Sub ItemActionHandler(ByVal sender As Object, ByVal e As EventArgs)
 
@@ -21,7 +21,7 @@ Public Class PageSplitControl
     ''' <summary>
     ''' Raised by btnRemove, so that the form removes this tab.
     ''' </summary>
-    Public Event dropRemoveTab As ItemActionHandler
+    Public Event removeTab As ItemActionHandler
 
     ''' <summary>
     ''' The file this tab is saved to: txtFileName as a .pdf file.
@@ -80,7 +80,7 @@ Public Class PageSplitControl
     End Sub
 
     Private Sub btnRemove_Click(sender As Object, e As EventArgs) Handles btnRemove.Click
-        RaiseEvent dropRemoveTab(Me, e)
+        RaiseEvent removeTab(Me, e)
     End Sub
 
     Private Sub lvPages_DragOver(sender As Object, e As DragEventArgs) Handles lvPages.DragOver

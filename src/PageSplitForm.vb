@@ -96,8 +96,8 @@ Partial Public Class PageSplitForm
             End If
         End Try
 
-        ' Every load resets the output to one "File1" tab. That tab gets no dropRemoveTab handler,
-        ' unlike tabs from newFileAdd, so it cannot be removed by a drop.
+        ' Every load resets the output to one "File1" tab. That tab gets no removeTab handler,
+        ' unlike tabs from newFileAdd, so its remove button does nothing.
         Me.OutputTabs.TabPages.Clear()
 
         tmpTabPage = New TabPage
@@ -341,7 +341,7 @@ Partial Public Class PageSplitForm
             newPreview.lvPages.LargeImageList = Me.PagesImageList
             newPreview.showLargeIcons(Me.PreviewCheckBox.Checked)
 
-            AddHandler newPreview.dropRemoveTab, AddressOf Me.removeFileTab
+            AddHandler newPreview.removeTab, AddressOf Me.removeFileTab
             AddHandler newPreview.dropOnto, AddressOf Me.btnAdd_Click
 
             FileNewTab.Controls.Add(newPreview)
