@@ -30,7 +30,7 @@ Partial Class PageSplitForm
         Me.FileLabel = New System.Windows.Forms.Label()
         Me.MainSplitContainer = New System.Windows.Forms.SplitContainer()
         Me.ThumbnailSplitContainer = New System.Windows.Forms.SplitContainer()
-        Me.lnkRefresh = New System.Windows.Forms.Button()
+        Me.RefreshButton = New System.Windows.Forms.Button()
         Me.PagesLabel = New System.Windows.Forms.Label()
         Me.PagesListView = New System.Windows.Forms.ListView()
         Me.LeftSplitContainer = New System.Windows.Forms.SplitContainer()
@@ -169,7 +169,7 @@ Partial Class PageSplitForm
         '
         'ThumbnailSplitContainer.Panel1
         '
-        Me.ThumbnailSplitContainer.Panel1.Controls.Add(Me.lnkRefresh)
+        Me.ThumbnailSplitContainer.Panel1.Controls.Add(Me.RefreshButton)
         Me.ThumbnailSplitContainer.Panel1.Controls.Add(Me.PagesLabel)
         '
         'ThumbnailSplitContainer.Panel2
@@ -180,16 +180,16 @@ Partial Class PageSplitForm
         Me.ThumbnailSplitContainer.SplitterWidth = 1
         Me.ThumbnailSplitContainer.TabIndex = 8
         '
-        'lnkRefresh
+        'RefreshButton
         '
-        Me.lnkRefresh.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.lnkRefresh.Enabled = False
-        Me.lnkRefresh.Image = ButtonImageResources.refresh
-        Me.lnkRefresh.Location = New System.Drawing.Point(307, 1)
-        Me.lnkRefresh.Name = "btnNewFile"
-        Me.lnkRefresh.Size = New System.Drawing.Size(25, 23)
-        Me.lnkRefresh.TabIndex = 14
-        Me.lnkRefresh.UseVisualStyleBackColor = True
+        Me.RefreshButton.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.RefreshButton.Enabled = False
+        Me.RefreshButton.Image = ButtonImageResources.refresh
+        Me.RefreshButton.Location = New System.Drawing.Point(307, 1)
+        Me.RefreshButton.Name = "btnNewFile"
+        Me.RefreshButton.Size = New System.Drawing.Size(25, 23)
+        Me.RefreshButton.TabIndex = 14
+        Me.RefreshButton.UseVisualStyleBackColor = True
         '
         'PagesLabel
         '
@@ -493,6 +493,6 @@ Partial Class PageSplitForm
     Friend WithEvents SplitWorker As System.ComponentModel.BackgroundWorker
     Friend WithEvents ToolTip As System.Windows.Forms.ToolTip
     Friend WithEvents NewFilePanel As System.Windows.Forms.Panel
-    Friend WithEvents lnkRefresh As System.Windows.Forms.Button
+    Friend WithEvents RefreshButton As System.Windows.Forms.Button
 
 End Class

@@ -10,7 +10,7 @@ Partial Public Class PageSplitForm
     Private loader As Thread
 
     Private start As New ThreadStart(AddressOf loadPages)
-    Private updater As New MethodInvoker(AddressOf runMethod)
+    Private updater As New MethodInvoker(AddressOf fillPageList)
 
     Private WithEvents inputDocument As New PDFWrapper
 
@@ -55,7 +55,7 @@ Partial Public Class PageSplitForm
             Me.password = String.Empty
 
             Me.LoadButton.Enabled = False
-            Me.lnkRefresh.Enabled = False
+            Me.RefreshButton.Enabled = False
 
             Me.inputDocument = New PDFWrapper
             Me.inputDocument.LoadPDF(Me.FileNameBox.Text)
@@ -76,7 +76,7 @@ Partial Public Class PageSplitForm
                         Me.inputDocument.OwnerPassword = Me.password
                     Else
                         Me.LoadButton.Enabled = True
-                        Me.lnkRefresh.Enabled = True
+                        Me.RefreshButton.Enabled = True
                         Exit Sub
                     End If
 
@@ -85,13 +85,13 @@ Partial Public Class PageSplitForm
                 Catch ex2 As System.Exception
                     MsgBox("Wrong password", MsgBoxStyle.Information)
                     Me.LoadButton.Enabled = True
-                    Me.lnkRefresh.Enabled = True
+                    Me.RefreshButton.Enabled = True
                     Exit Sub
                 End Try
             Else
                 MsgBox("Error: " & ex.Message, MsgBoxStyle.Information)
                 Me.LoadButton.Enabled = True
-                Me.lnkRefresh.Enabled = True
+                Me.RefreshButton.Enabled = True
                 Exit Sub
             End If
         End Try
@@ -122,7 +122,7 @@ Partial Public Class PageSplitForm
 
         If Not (Me.inputDocument Is Nothing) Then
             Me.LeftSplitContainer.Panel1.Enabled = True
-            ' The thread only posts runMethod back to the UI thread; the rendering itself runs in
+            ' The thread only posts fillPageList back to the UI thread; the rendering itself runs in
             ' LoadPagesWorker.
             loader = New System.Threading.Thread(start)
             loader.IsBackground = True
@@ -155,7 +155,7 @@ Partial Public Class PageSplitForm
     ''' thumbnails are reassigned and when saving, so that format must not change; Tag holds the
     ''' thumbnail path used by the double-click preview.
     ''' </summary>
-    Private Sub runMethod()
+    Private Sub fillPageList()
 
         Me.PagesLabel.Text = "Loading..."
 
@@ -172,7 +172,7 @@ Partial Public Class PageSplitForm
         For i As Integer = 1 To Me.inputDocument.PageCount
             ' For C:\docs\report.pdf, page 3 maps to <temp>\pdfsplit\reportpage-3.jpg; the same
             ' expression is rebuilt in loadPages_DoWork, loadPages_RunWorkerCompleted and
-            ' lnkRefresh_Click, and all four must stay identical.
+            ' RefreshButton_Click, and all four must stay identical.
             Dim tmpFile As String = System.IO.Path.GetTempPath() & "\pdfsplit\" & System.IO.Path.GetFileNameWithoutExtension(Me.FileNameBox.Text) & String.Format("page-{0}.jpg", i)
             lvItem = New ListViewItem
             lvItem.Tag = tmpFile
@@ -231,7 +231,7 @@ Partial Public Class PageSplitForm
             End If
 
             Me.LoadButton.Enabled = True
-            Me.lnkRefresh.Enabled = True
+            Me.RefreshButton.Enabled = True
 
             Me.PagesLabel.Text = Me.inputDocument.PageCount & " Pages loaded"
 
@@ -245,7 +245,7 @@ Partial Public Class PageSplitForm
             'Force the IL index for listview items on the first tab
             Dim lvItem As ListViewItem
             ' Thumbnails were added to the image list without keys, so the ImageKey set in
-            ' runMethod matches nothing; ImageIndex i - 1 ties page i to the i-th image instead.
+            ' fillPageList matches nothing; ImageIndex i - 1 ties page i to the i-th image instead.
             For i = 1 To Me.inputDocument.PageCount
                 lvItem = Me.PagesListView.Items.Item(i - 1)
                 lvItem.ImageIndex = (i - 1)
@@ -300,7 +300,7 @@ Partial Public Class PageSplitForm
         Me.Refresh()
     End Sub
 
-    Private Sub tmpListView_DoubleClick(sender As Object, e As EventArgs) Handles PagesListView.DoubleClick
+    Private Sub lvPages_DoubleClick(sender As Object, e As EventArgs) Handles PagesListView.DoubleClick
         ' Previews open only in large icon mode, from the thumbnail path kept in the item's Tag.
         If Me.PagesListView.SelectedItems.Count = 0 Or Not (Me.PreviewCheckBox.Checked) Then
             Exit Sub
@@ -419,7 +419,7 @@ Partial Public Class PageSplitForm
         Dim position As Integer = 1
 
         For Each lvItem As ListViewItem In Me.PagesListView.Items
-            ' position is 1-based in the page list, which runMethod fills in page
+            ' position is 1-based in the page list, which fillPageList fills in page
             ' order, so odd positions are pages 1, 3, 5 and so on. AndAlso keeps the other pages
             ' from reaching addFileToList.
             If (position Mod 2 = 1 AndAlso currentSP.addFileToList(lvItem.Clone)) Then
@@ -782,7 +782,7 @@ Partial Public Class PageSplitForm
 
     End Sub
 
-    Private Sub dropOnTab(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles OutputTabs.DragOver
+    Private Sub OutputTabs_DragOver(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles OutputTabs.DragOver
 
         For i As Integer = 0 To e.Data.GetFormats.Length - 1
             If e.Data.GetFormats()(i).Equals("System.Windows.Forms.ListView+SelectedListViewItemCollection") Then
@@ -835,17 +835,17 @@ Partial Public Class PageSplitForm
     End Sub
 
     ''' <summary>
-    ''' Cpages of Tpages are done; 7 of 20 shows 35%.
+    ''' donePages of totalPages are done; 7 of 20 shows 35%.
     ''' </summary>
-    Private Function pagesPrint(ByVal Tpages As Integer, ByVal Cpages As Integer) As Boolean Handles inputDocument.ExportJpgProgress
+    Private Function showExportProgress(ByVal totalPages As Integer, ByVal donePages As Integer) As Boolean Handles inputDocument.ExportJpgProgress
         ' Raised on the worker threads that export pages.
         Me.Invoke(New MethodInvoker(Sub()
             PagesLabel.Text = _
-      String.Format("Tpages {0} ->" & vbLf & " Cpages are {1}% completed", Tpages, Math.Round(Cpages / Tpages * 100, 0))
+      String.Format("Tpages {0} ->" & vbLf & " Cpages are {1}% completed", totalPages, Math.Round(donePages / totalPages * 100, 0))
         End Sub))
     End Function
 
-    Private Sub lnkRefresh_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lnkRefresh.Click
+    Private Sub RefreshButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RefreshButton.Click
 
         ' Nothing to refresh before a file is loaded; errors during the rebuild are ignored and
         ' the cursor is restored either way.

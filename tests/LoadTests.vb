@@ -113,7 +113,7 @@ Public Class LoadTests
         Run(Sub()
                 Dim splitter As PageSplitForm = Loaded(MakePdf(2))
                 splitter.PagesImageList.Images.Clear()
-                splitter.lnkRefresh.PerformClick()
+                splitter.RefreshButton.PerformClick()
                 Assert.Equal(2, splitter.PagesListView.LargeImageList.Images.Count)
             End Sub)
     End Sub
