@@ -8,8 +8,8 @@ using System.Text.RegularExpressions;
 
 namespace PDFLibNet
 {
-    /// <summary>Cpages of Tpages are rendered; returning true stops the export.</summary>
-    public delegate bool ExportJpgProgressHandler(int Tpages, int Cpages);
+    /// <summary>donePages of totalPages are rendered; returning true stops the export.</summary>
+    public delegate bool ExportJpgProgressHandler(int totalPages, int donePages);
 
     public class PDFWrapper
     {
